@@ -139,7 +139,7 @@ Public Class frm_main
 	''' Stops the beat timer and closes the MIDI handle if one was opened. Cancel is passed back
 	''' unchanged.
 	''' </summary>
-	Public Sub frm_main_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs)
+	Public Sub frm_main_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 		Dim Cancel As Boolean = eventArgs.Cancel
 		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
 		
@@ -164,7 +164,9 @@ Public Class frm_main
 		pW0 = 0
 		
 		pW0 = Me.Width - 24 - 48 + 4
-		pH0 = Me.Height - 180
+		' The bottom button row is anchored and grows with the font's autoscaling, so Picture2 ends
+		' 3 px above it.
+		pH0 = btn_f1.Top - 64 - Picture2.Height - 3
 		
 		If (pW0 > 0) And (pH0 > 0) Then
 			Picture1.Left = 24
@@ -510,6 +512,8 @@ Public Class frm_main
         intMrgnL = 40
         intMrgnR = 40
         intMrgnT = 20
+        ' Autoscaling has enlarged the window since InitializeComponent: place the pictures anew.
+        frm_main_Resize(Me, EventArgs.Empty)
         setPatMenu()
         'def_motion(i)とtemp_motion(i)
         make_def_motion(def_motion)
@@ -705,7 +709,8 @@ Public Class frm_main
 		mfont = New Font("Arial", 30)
 		wideBmark = g.MeasureString(ch, mfont, 1000, sf).Width
 		g.Clear(Picture2.BackColor)
-		Picture2.Font = mfont
+		' Mono repaints, and so wipes the labels, on every new Font even when it is equal.
+		If Not mfont.Equals(Picture2.Font) Then Picture2.Font = mfont
 
         i = 1 'Beat数字 - i, 拍のない場合にも弾が正反射するため
         For j = 0 To 29
@@ -1178,6 +1183,7 @@ man2:
 			sound_timer.Stop()
 			midiOff_timer.Stop()
 			stopstatus = True
+			startbtnStatus = True
 			btn_start.Text = "START"
 			btn_start.Focus()
 		Else
@@ -1210,7 +1216,7 @@ man2:
 		
 		' KeyPress runs before the character reaches Text, so this rebuild still sees the old
 		' pattern. txtBeat_TextChanged rebuilds with the new one. Beat digits are 1–9 only.
-		If (KeyAscii >= 49) And (KeyAscii <= 57) Or (KeyAscii = 32) Or KeyAscii = System.Windows.Forms.Keys.Enter Or (KeyAscii = System.Windows.Forms.Keys.Back) Or (KeyAscii = System.Windows.Forms.Keys.Delete) Or (KeyAscii = System.Windows.Forms.Keys.Left) Or (KeyAscii = System.Windows.Forms.Keys.Right) Then
+		If (KeyAscii >= 49) And (KeyAscii <= 57) Or (KeyAscii = 32) Or KeyAscii = System.Windows.Forms.Keys.Enter Or (KeyAscii = System.Windows.Forms.Keys.Back) Then
 			If Len(txtBeat.Text) > 0 Then
 				make_def_motion(def_motion)
 			End If

@@ -1,0 +1,97 @@
+Imports System.IO
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Opens the program's main window as My.Application does (its default instance), drives it as a
+''' user would through its own events, and reads the messages that the MIDI stand-in prints on
+''' standard error.
+''' </summary>
+Public Module Driver
+    Private Declare Function dup Lib "libc" (ByVal fd As Integer) As Integer
+    Private Declare Function dup2 Lib "libc" (ByVal oldFd As Integer, ByVal newFd As Integer) As Integer
+
+    Private midiPath As String
+    Private midiFile As FileStream
+    Private savedStderr As Integer
+
+    Public Function OpenMain() As Global.Auftakt.frm_main
+        midiPath = Path.GetTempFileName()
+        midiFile = New FileStream(midiPath, FileMode.Create, FileAccess.Write, FileShare.ReadWrite)
+        savedStderr = dup(2)
+        dup2(midiFile.SafeFileHandle.DangerousGetHandle().ToInt32(), 2)
+        Dim main = Global.Auftakt.My.MyProject.Forms.frm_main
+        main.Show()
+        WaitFor(Function() main.stopstatus)
+        Return main
+    End Function
+
+    Public Sub CloseMain(ByVal main As Form)
+        main.Close()
+        Pump(50)
+        dup2(savedStderr, 2)
+        midiFile.Close()
+        File.Delete(midiPath)
+    End Sub
+
+    ''' <summary>The lines the MIDI stand-in has printed since the window opened.</summary>
+    Public Function Midi() As String()
+        Using reader As New StreamReader(New FileStream(midiPath, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            Return reader.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        End Using
+    End Function
+
+    Public Sub Pump(ByVal milliseconds As Integer)
+        Dim clock = Diagnostics.Stopwatch.StartNew()
+        Do
+            Application.DoEvents()
+            Threading.Thread.Sleep(1)
+        Loop While clock.ElapsedMilliseconds < milliseconds
+    End Sub
+
+    Public Sub WaitFor(ByVal condition As Func(Of Boolean), Optional ByVal milliseconds As Integer = 5000)
+        Dim clock = Diagnostics.Stopwatch.StartNew()
+        Do Until condition() OrElse clock.ElapsedMilliseconds > milliseconds
+            Application.DoEvents()
+            Threading.Thread.Sleep(1)
+        Loop
+        Assert.True(condition(), "waited in vain")
+    End Sub
+
+    Private Sub Raise(ByVal target As Control, ByVal method As String, ByVal e As EventArgs)
+        GetType(Control).GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {e})
+    End Sub
+
+    ''' <summary>A key pressed with the focus on a button: the window sees it first (KeyPreview).</summary>
+    Public Function Press(ByVal main As Global.Auftakt.frm_main, ByVal key As Keys) As Boolean
+        If main.ActiveControl Is main.txtBeat OrElse main.ActiveControl Is main.cmb_speed Then main.ActiveControl = main.btn_start
+        Dim e As New KeyEventArgs(key)
+        Raise(main, "OnKeyDown", e)
+        If Not e.Handled AndAlso main.ActiveControl IsNot Nothing Then Raise(main.ActiveControl, "OnKeyDown", e)
+        Return e.Handled
+    End Function
+
+    ''' <summary>
+    ''' Types into a box that has the focus: each key goes to the window's KeyDown, then to the box's
+    ''' KeyPress, and a character that neither refuses is added to the text.
+    ''' </summary>
+    Public Sub Type(ByVal main As Form, ByVal box As Control, ByVal text As String)
+        main.ActiveControl = box
+        For Each c As Char In text
+            Dim key As Keys = If(c = "/"c, Keys.OemQuestion, CType(AscW(Char.ToUpper(c)), Keys))
+            Dim down As New KeyEventArgs(key)
+            Raise(main, "OnKeyDown", down)
+            If down.Handled Then Continue For
+            Dim e As New KeyPressEventArgs(c)
+            Raise(box, "OnKeyPress", e)
+            If Not e.Handled AndAlso e.KeyChar <> vbCr AndAlso main.ActiveControl Is box Then box.Text &= e.KeyChar
+        Next
+    End Sub
+
+    ''' <summary>Empties the box, then types into it.</summary>
+    Public Sub Retype(ByVal main As Form, ByVal box As Control, ByVal text As String)
+        box.Text = ""
+        Type(main, box, text)
+    End Sub
+End Module
