@@ -412,6 +412,8 @@ Public Class frm_main
 			i_spd = Val(cmb_speed.Text)
 			Select Case KeyCode
 				Case System.Windows.Forms.Keys.Up
+					' Handled keeps the combo box from moving the new choice on by one again.
+					eventArgs.Handled = True
 					For i = cmb_speed.Items.Count To 1 Step -1
 						If i_spd >= Val(GetItemString(cmb_speed, i - 1)) Then
 							If i >= cmb_speed.Items.Count Then
@@ -423,6 +425,7 @@ Public Class frm_main
 						End If
 					Next 
 				Case System.Windows.Forms.Keys.Down
+					eventArgs.Handled = True
 					inJ = cmb_speed.Items.Count - 1
 					For i = 0 To inJ
 						If i_spd <= Val(GetItemString(cmb_speed, i)) Then

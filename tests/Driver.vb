@@ -63,9 +63,8 @@ Public Module Driver
         GetType(Control).GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {e})
     End Sub
 
-    ''' <summary>A key pressed with the focus on a button: the window sees it first (KeyPreview).</summary>
+    ''' <summary>A key pressed: the window sees it first (KeyPreview), then the focused control.</summary>
     Public Function Press(ByVal main As Global.Auftakt.frm_main, ByVal key As Keys) As Boolean
-        If main.ActiveControl Is main.txtBeat OrElse main.ActiveControl Is main.cmb_speed Then main.ActiveControl = main.btn_start
         Dim e As New KeyEventArgs(key)
         Raise(main, "OnKeyDown", e)
         If Not e.Handled AndAlso main.ActiveControl IsNot Nothing Then Raise(main.ActiveControl, "OnKeyDown", e)
@@ -89,8 +88,9 @@ Public Module Driver
         Next
     End Sub
 
-    ''' <summary>Empties the box, then types into it.</summary>
+    ''' <summary>Empties the box, which leaves no list entry chosen, then types into it.</summary>
     Public Sub Retype(ByVal main As Form, ByVal box As Control, ByVal text As String)
+        If TypeOf box Is ComboBox Then CType(box, ComboBox).SelectedIndex = -1
         box.Text = ""
         Type(main, box, text)
     End Sub
