@@ -1463,7 +1463,9 @@ man2:
 				DS_n = def_motion(Beat_m).div
 			End If
 		End If
-		' Example: T0 738 ms and DS_n 2 give a subdivision note every 369 ms.
+		' Example: T0 738 ms and DS_n 2 give a subdivision note every 369 ms. Stop restarts the
+		' count at this beat, as Start alone leaves a running timer as it was.
+		sound_timer.Stop()
 		sound_timer.Interval = def_motion(Beat_m).T0 / DS_n
         sound_timer.Start()
         stopstatus = False

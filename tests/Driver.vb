@@ -27,13 +27,15 @@ Public Module Driver
         Return main
     End Function
 
-    Public Sub CloseMain(ByVal main As Form)
+    ''' <summary>Closes the window and returns all that the MIDI stand-in printed.</summary>
+    Public Function CloseMain(ByVal main As Form) As String()
         main.Close()
         Pump(50)
+        CloseMain = Midi()
         dup2(savedStderr, 2)
         midiFile.Close()
         File.Delete(midiPath)
-    End Sub
+    End Function
 
     ''' <summary>The lines the MIDI stand-in has printed since the window opened.</summary>
     Public Function Midi() As String()
@@ -61,6 +63,11 @@ Public Module Driver
 
     Private Sub Raise(ByVal target As Control, ByVal method As String, ByVal e As EventArgs)
         GetType(Control).GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, {e})
+    End Sub
+
+    ''' <summary>A click on a control, such as a check box, that has no PerformClick.</summary>
+    Public Sub Click(ByVal target As Control)
+        Raise(target, "OnClick", EventArgs.Empty)
     End Sub
 
     ''' <summary>A key pressed: the window sees it first (KeyPreview), then the focused control.</summary>
