@@ -38,6 +38,7 @@
     Public WithEvents Frame1 As System.Windows.Forms.GroupBox
     Public WithEvents Label2 As System.Windows.Forms.Label
     Public WithEvents sound_switch As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
+    Public WithEvents menu1 As System.Windows.Forms.ComboBox
     '注意: 以下のプロシージャは Windows フォーム デザイナで必要です。
     'Windows フォーム デザイナを使用して変更可能です。
     'コード エディタを使って変更しないでください。
@@ -78,6 +79,7 @@
         Me.Label1 = New System.Windows.Forms.Label
         Me.Picture2 = New System.Windows.Forms.PictureBox
         Me.Picture1 = New System.Windows.Forms.PictureBox
+        Me.menu1 = New System.Windows.Forms.ComboBox
         Me.Frame1.SuspendLayout()
         CType(Me.sound_switch, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Picture2, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -506,6 +508,18 @@
         Me.Picture1.TabIndex = 16
         Me.Picture1.TabStop = False
         '
+        'menu1
+        '
+        Me.menu1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.menu1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.menu1.DropDownWidth = 200
+        Me.menu1.Location = New System.Drawing.Point(580, 565)
+        Me.menu1.Name = "menu1"
+        Me.menu1.Size = New System.Drawing.Size(56, 20)
+        Me.menu1.TabIndex = 30
+        Me.menu1.TabStop = False
+        Me.ToolTip1.SetToolTip(Me.menu1, "Presets")
+        '
         'frm_main
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
@@ -514,6 +528,7 @@
         Me.CancelButton = Me.btn_f5
         Me.ClientSize = New System.Drawing.Size(702, 592)
         Me.Controls.Add(Me.Frame1)
+        Me.Controls.Add(Me.menu1)
         Me.Controls.Add(Me.btn_f5)
         Me.Controls.Add(Me.btn_f8)
         Me.Controls.Add(Me.btn_f7)

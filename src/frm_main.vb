@@ -804,6 +804,7 @@ Public Class frm_main
 		
 		If menu1_n > 0 Then
 			For i = menu1_n - 1 To 0 Step -1
+				menu1.Items.RemoveAt(i)
 			Next 
 		End If
 		FileOpen(1, "./menu.txt", OpenMode.Input)
@@ -832,8 +833,13 @@ Public Class frm_main
 			End If
 		Loop 
 		menu1_n = i
+		For i = 0 To menu1_n - 1
+			menu1.Items.Add(m_parm(i).title)
+		Next
         FileClose(1)
         '2008.1.27 追加
+        ' The flag swaps temp_motion in at the next beat, so it is built first.
+        make_def_motion(temp_motion)
         flg_sp_chg = True
         Exit Sub
 man2: 
@@ -950,6 +956,8 @@ man2:
 		Picture1.Font = mfont
 		wideBmark = g.MeasureString(str, mfont, 1000, sf).Width
 		Picture1.ForeColor = Color.White
+		' The new font repaints Picture1: that comes first, so it does not wipe the memo.
+		Picture1.Update()
 		Dim y_cr As Integer = Picture1.Height - 0.88 * Picture1.Height
 		Dim x_cr As Integer = Picture1.Width / 2 - wideBmark / 2
 		g.DrawString(str, mfont, bcol_brush, x_cr, y_cr)
@@ -1194,7 +1202,12 @@ man2:
 		End If
 	End Sub
 
-    Private Sub menu1_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub menu1_SelectedIndexChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles menu1.SelectedIndexChanged
+        ' Emptying the list in setPatMenu leaves no entry chosen.
+        If menu1.SelectedIndex >= 0 Then setMenuParm(menu1.SelectedIndex)
+    End Sub
+
+    Private Sub menu1_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles menu1.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 
         If KeyAscii = System.Windows.Forms.Keys.Enter Then
