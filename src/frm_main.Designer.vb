@@ -39,6 +39,8 @@
     Public WithEvents Label2 As System.Windows.Forms.Label
     Public WithEvents sound_switch As Microsoft.VisualBasic.Compatibility.VB6.RadioButtonArray
     Public WithEvents menu1 As System.Windows.Forms.ComboBox
+    Public WithEvents btn_save As System.Windows.Forms.Button
+    Public WithEvents btn_tune As System.Windows.Forms.Button
     '注意: 以下のプロシージャは Windows フォーム デザイナで必要です。
     'Windows フォーム デザイナを使用して変更可能です。
     'コード エディタを使って変更しないでください。
@@ -80,6 +82,8 @@
         Me.Picture2 = New System.Windows.Forms.PictureBox
         Me.Picture1 = New System.Windows.Forms.PictureBox
         Me.menu1 = New System.Windows.Forms.ComboBox
+        Me.btn_save = New System.Windows.Forms.Button
+        Me.btn_tune = New System.Windows.Forms.Button
         Me.Frame1.SuspendLayout()
         CType(Me.sound_switch, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.Picture2, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -520,6 +524,24 @@
         Me.menu1.TabStop = False
         Me.ToolTip1.SetToolTip(Me.menu1, "Presets")
         '
+        'btn_save
+        '
+        Me.btn_save.Location = New System.Drawing.Point(249, 5)
+        Me.btn_save.Name = "btn_save"
+        Me.btn_save.Size = New System.Drawing.Size(66, 22)
+        Me.btn_save.TabIndex = 31
+        Me.btn_save.TabStop = False
+        Me.btn_save.Text = "SAVE"
+        '
+        'btn_tune
+        '
+        Me.btn_tune.Location = New System.Drawing.Point(249, 31)
+        Me.btn_tune.Name = "btn_tune"
+        Me.btn_tune.Size = New System.Drawing.Size(66, 22)
+        Me.btn_tune.TabIndex = 32
+        Me.btn_tune.TabStop = False
+        Me.btn_tune.Text = "TUNE"
+        '
         'frm_main
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
@@ -529,6 +551,8 @@
         Me.ClientSize = New System.Drawing.Size(702, 592)
         Me.Controls.Add(Me.Frame1)
         Me.Controls.Add(Me.menu1)
+        Me.Controls.Add(Me.btn_save)
+        Me.Controls.Add(Me.btn_tune)
         Me.Controls.Add(Me.btn_f5)
         Me.Controls.Add(Me.btn_f8)
         Me.Controls.Add(Me.btn_f7)

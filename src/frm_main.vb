@@ -294,6 +294,13 @@ Public Class frm_main
     Private Sub btn_f6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_f6.Click 'TAP
         tapping()
     End Sub
+    Private Sub btn_save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_save.Click
+        ' setPatMenu turns save_mode off for a menu.txt line starting "save=o".
+        If save_mode Then frm_save.Show()
+    End Sub
+    Private Sub btn_tune_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_tune.Click
+        frm_tune.Show()
+    End Sub
     Private Sub btn_f7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_f7.Click 'Sound ON/OFF
         chkSound.Checked = Not chkSound.Checked
     End Sub

@@ -51,7 +51,7 @@ err_:
 		
 		beat.Text = frm_main.txtBeat.Text
 		
-		If frm_main.sound_switch.Item(0).Checked Then
+		If frm_main._sound_switch_1.Checked Then
 			chkS.CheckState = System.Windows.Forms.CheckState.Checked
 		End If
 		chkA.CheckState = frm_main.BGdisp.CheckState

@@ -27,8 +27,11 @@ Public Module Driver
         Return main
     End Function
 
-    ''' <summary>Closes the window and returns all that the MIDI stand-in printed.</summary>
+    ''' <summary>Closes the window, and any other it opened, and returns all that the MIDI stand-in printed.</summary>
     Public Function CloseMain(ByVal main As Form) As String()
+        For Each window In Application.OpenForms.Cast(Of Form)().Where(Function(f) f IsNot main).ToList()
+            window.Close()
+        Next
         main.Close()
         Pump(50)
         CloseMain = Midi()
@@ -42,6 +45,23 @@ Public Module Driver
         Using reader As New StreamReader(New FileStream(midiPath, FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
             Return reader.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
         End Using
+    End Function
+
+    ''' <summary>Runs an action and closes each message box it shows; returns their texts.</summary>
+    Public Function MessagesShownWhile(ByVal action As Action) As List(Of String)
+        Dim shown As New List(Of String)
+        Using watch As New Timer With {.Interval = 100}
+            AddHandler watch.Tick,
+                Sub()
+                    For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm").ToList()
+                        shown.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box)))
+                        box.Close()
+                    Next
+                End Sub
+            watch.Start()
+            action()
+        End Using
+        Return shown
     End Function
 
     Public Sub Pump(ByVal milliseconds As Integer)

@@ -69,4 +69,56 @@ Public Class PresetTests
         Assert.Empty(main.menu1.Items)
         Assert.True(main.save_mode)
     End Sub
+
+    <Fact>
+    Public Sub SaveAppendsThePresetAndTheListShowsIt()
+        IO.File.WriteAllLines("menu.txt", {"Waltz parm=(3) m96 s1 memo=slow"})
+        main = OpenMain()
+        Retype(main, main.txtBeat, "2 3")
+        Retype(main, main.cmb_speed, "120" & vbCr)
+        main.btn_save.PerformClick()
+        Dim save = Global.Auftakt.My.MyProject.Forms.frm_save
+        Assert.True(save.Visible)
+        Assert.Equal({"2 3", "120"}, {save.beat.Text, save.tempo.Text})
+        Assert.Equal({True, False, True, False}, {save.chkS.Checked, save.chkA.Checked, save.chkD.Checked, save.chkF.Checked})
+        Dim made = Date.ParseExact(save.title.Text, "yyyyMMddHHmmss", Globalization.CultureInfo.InvariantCulture)
+        Assert.InRange((Now - made).TotalSeconds, 0, 5)
+        save.memo.Text = "slow"
+        save.btn_save.PerformClick()
+        Assert.True(save.IsDisposed)
+        Assert.Equal({"Waltz parm=(3) m96 s1 memo=slow", save.title.Text & " parm=(2 3) m120 s1 a0 d1 g0 f0 memo=slow"}, IO.File.ReadAllLines("menu.txt"))
+        Assert.Equal({"Waltz", save.title.Text}, main.menu1.Items.Cast(Of String)())
+        ' An empty tempo is saved as 80, and no memo is written without one.
+        main.btn_save.PerformClick()
+        save = Global.Auftakt.My.MyProject.Forms.frm_save
+        save.tempo.Text = ""
+        save.btn_save.PerformClick()
+        Assert.Equal(save.title.Text & " parm=(2 3) m80 s1 a0 d1 g0 f0", IO.File.ReadAllLines("menu.txt").Last())
+        ' Cancel writes nothing.
+        main.btn_save.PerformClick()
+        Global.Auftakt.My.MyProject.Forms.frm_save.btn_cancel.PerformClick()
+        Assert.Equal(3, IO.File.ReadAllLines("menu.txt").Length)
+    End Sub
+
+    <Fact>
+    Public Sub SaveSaysSoWhereMenuTxtCannotBeWritten()
+        IO.Directory.CreateDirectory("menu.txt")
+        main = OpenMain()
+        Dim shown = MessagesShownWhile(Sub() main.btn_save.PerformClick())
+        Dim save = Global.Auftakt.My.MyProject.Forms.frm_save
+        shown.AddRange(MessagesShownWhile(Sub() save.btn_save.PerformClick()))
+        Assert.Equal(2, shown.Where(Function(text) text.StartsWith("ファイルへの書き込みができ")).Count())
+        save.btn_cancel.PerformClick()
+        Assert.True(save.IsDisposed)
+        Press(main, Keys.F5)
+        Assert.Equal("STOP", main.btn_start.Text)
+    End Sub
+
+    <Fact>
+    Public Sub SaveIsOffAfterASaveOffLine()
+        IO.File.WriteAllLines("menu.txt", {"save=off"})
+        main = OpenMain()
+        main.btn_save.PerformClick()
+        Assert.DoesNotContain(Application.OpenForms.Cast(Of Form)(), Function(window) TypeOf window Is Global.Auftakt.frm_save)
+    End Sub
 End Class
