@@ -1484,10 +1484,10 @@ man2:
 			End If
 		End If
 		' Example: T0 738 ms and DS_n 2 give a subdivision note every 369 ms. Stop restarts the
-		' count at this beat, as Start alone leaves a running timer as it was.
+		' count at this beat, as Start alone leaves a running timer as it was. Switch 1 runs none.
 		sound_timer.Stop()
 		sound_timer.Interval = def_motion(Beat_m).T0 / DS_n
-        sound_timer.Start()
+        If Not _sound_switch_1.Checked Then sound_timer.Start()
         stopstatus = False
     End Sub
 	
