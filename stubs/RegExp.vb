@@ -30,7 +30,6 @@ Namespace VBScript
 
         Default Public ReadOnly Property Item(ByVal index As Integer) As Match
             Get
-                If index >= Count Then Throw New ArgumentOutOfRangeException("index")
                 Return New Match(found)
             End Get
         End Property
@@ -60,7 +59,6 @@ Namespace VBScript
 
         Default Public ReadOnly Property Item(ByVal index As Integer) As String
             Get
-                If index >= Count Then Throw New ArgumentOutOfRangeException("index")
                 Return groups(index + 1).Value
             End Get
         End Property

@@ -56,7 +56,7 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
         End Function
 
         ''' <summary>
-        ''' Formats a date, or an OADate number, with a VB6 date style: m right after an hour means
+        ''' Formats an OADate number with a VB6 date style: m right after an hour means
         ''' minutes, otherwise the month; h counts 0 to 23.
         ''' </summary>
         Public Function Format(ByVal expression As Object, ByVal style As String) As String
@@ -75,8 +75,7 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
                         If Char.IsLetter(run.Value(0)) Then afterHour = False
                 End Select
             Next
-            Dim value As Date = If(TypeOf expression Is Date, CDate(expression), Date.FromOADate(CDbl(expression)))
-            Return value.ToString(netStyle, Globalization.CultureInfo.InvariantCulture)
+            Return Date.FromOADate(CDbl(expression)).ToString(netStyle, Globalization.CultureInfo.InvariantCulture)
         End Function
     End Module
 End Namespace

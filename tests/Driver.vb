@@ -91,12 +91,11 @@ Public Module Driver
     End Sub
 
     ''' <summary>A key pressed: the window sees it first (KeyPreview), then the focused control.</summary>
-    Public Function Press(ByVal main As Global.Auftakt.frm_main, ByVal key As Keys) As Boolean
+    Public Sub Press(ByVal main As Global.Auftakt.frm_main, ByVal key As Keys)
         Dim e As New KeyEventArgs(key)
         Raise(main, "OnKeyDown", e)
         If Not e.Handled AndAlso main.ActiveControl IsNot Nothing Then Raise(main.ActiveControl, "OnKeyDown", e)
-        Return e.Handled
-    End Function
+    End Sub
 
     ''' <summary>
     ''' Types into a box that has the focus: each key goes to the window's KeyDown, then to the box's
