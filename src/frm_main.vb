@@ -1091,6 +1091,11 @@ man2:
 		End Select
 	End Sub
 	
+	' Under Mono a focused button clicks on Space's key-up even when KeyDown has handled the key.
+	Private Sub frm_main_KeyUp(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyUp
+		If eventArgs.KeyCode = Keys.Space AndAlso Not (Me.ActiveControl Is cmb_speed OrElse Me.ActiveControl Is txtBeat) Then eventArgs.Handled = True
+	End Sub
+	
 	''' <summary>
 	''' Shortens the pattern by one character, never below one, and refills it with 1s: "2 1"
 	''' becomes "11". Setting txtBeat.Text also raises TextChanged.

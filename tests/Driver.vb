@@ -90,11 +90,16 @@ Public Module Driver
         Raise(target, "OnClick", EventArgs.Empty)
     End Sub
 
-    ''' <summary>A key pressed: the window sees it first (KeyPreview), then the focused control.</summary>
+    ''' <summary>
+    ''' A key pressed and let go: the window sees its KeyDown and then its KeyUp first (KeyPreview),
+    ''' and the focused control sees each unless the window handled it.
+    ''' </summary>
     Public Sub Press(ByVal main As Global.Auftakt.frm_main, ByVal key As Keys)
-        Dim e As New KeyEventArgs(key)
-        Raise(main, "OnKeyDown", e)
-        If Not e.Handled AndAlso main.ActiveControl IsNot Nothing Then Raise(main.ActiveControl, "OnKeyDown", e)
+        For Each method In {"OnKeyDown", "OnKeyUp"}
+            Dim e As New KeyEventArgs(key)
+            Raise(main, method, e)
+            If Not e.Handled AndAlso main.ActiveControl IsNot Nothing Then Raise(main.ActiveControl, method, e)
+        Next
     End Sub
 
     ''' <summary>

@@ -137,13 +137,15 @@ Public Class MainWindowTests
         Press(main, Keys.D2)
         WaitFor(Function() main.stopstatus)
         Assert.Equal(1, main.Beat_m)
-        ' A digit while stopped starts from that beat's mark; Space stops again.
+        ' A digit while stopped starts from that beat's mark; Space stops again, and starts for good.
         Press(main, Keys.D4)
         Assert.Equal(3, main.Beat_m)
         Assert.False(main.stopstatus)
         Press(main, Keys.Space)
         WaitFor(Function() main.stopstatus)
-        Press(main, Keys.F5)
+        Press(main, Keys.Space)
+        Pump(700)
+        Assert.False(main.stopstatus)
         Assert.Equal("STOP", main.btn_start.Text)
     End Sub
 
