@@ -53,6 +53,10 @@ Friend Class frm_tune
         Me.Close()
     End Sub
 
+    Private Sub frm_tune_FormClosed(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+        If hMid <> 0 Then midiOutClose(hMid)
+    End Sub
+
     Private Sub btn_tune_on_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn_tune_on.Click
         If status Then
             midiOutShortMsg(hMid, 128 + note * 256)

@@ -57,13 +57,14 @@ Public Class TuneTests
     Public Sub CloseOrThirtySecondsEndTheNoteAndTheWindow()
         Dim tune = OpenTune()
         tune.btn_tune_on.PerformClick()
-        Assert.Equal("004580", SentWhile(Sub() tune.btn_tune_close.PerformClick()).Last())
+        ' Each window closed gives its MIDI device back.
+        Assert.Equal({"004580", "midiOutClose"}, SentWhile(Sub() tune.btn_tune_close.PerformClick()))
         Assert.True(tune.IsDisposed)
         tune = OpenTune()
         Assert.Equal(30000, tune.tune_timer.Interval)
         tune.btn_tune_B.PerformClick()
         ' The test does not wait the 30 s.
         tune.tune_timer.Interval = 100
-        Assert.Equal("004680", SentWhile(Sub() WaitFor(Function() tune.IsDisposed)).Last())
+        Assert.Equal({"004680", "midiOutClose"}, SentWhile(Sub() WaitFor(Function() tune.IsDisposed)))
     End Sub
 End Class
