@@ -112,8 +112,9 @@ Public Class frm_main
 	Public m_parm(100) As parm
 	Public menu1_n As Short
 	Public memoStr As String
-	Public def_motion(30) As motionParm
-	Public temp_motion(30) As motionParm
+	' With div. on, each of txtBeat's 15 characters may give up to 9 beats.
+	Public def_motion(134) As motionParm
+	Public temp_motion(134) As motionParm
 	Public beat_pos(30) As Short
 	Public flg_sp_chg As Boolean
 	Public bgcolor0 As Color
@@ -1003,6 +1004,7 @@ man2:
 				Select Case KeyCode
 					Case Keys.B
 						txtBeat.Focus()
+						isProcessed = True
 					Case Keys.T
 						cmb_speed.Focus()
 						isProcessed = True

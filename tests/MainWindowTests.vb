@@ -112,6 +112,10 @@ Public Class MainWindowTests
 
     <Fact>
     Public Sub StartFliesAnArcPerBeatAndStopHaltsOnTheChosenBeat()
+        ' B while stopped only moves to the beat pattern.
+        Press(main, Keys.B)
+        Assert.Same(main.txtBeat, main.ActiveControl)
+        Assert.Equal("START", main.btn_start.Text)
         Retype(main, main.cmb_speed, "120" & vbCr)
         main.btn_start.PerformClick()
         Assert.Equal("STOP", main.btn_start.Text)
@@ -147,6 +151,11 @@ Public Class MainWindowTests
         Pump(700)
         Assert.False(main.stopstatus)
         Assert.Equal("STOP", main.btn_start.Text)
+        ' After a stop by another key, one press of START starts again.
+        Press(main, Keys.X)
+        WaitFor(Function() main.stopstatus)
+        main.btn_start.PerformClick()
+        Assert.False(main.stopstatus)
     End Sub
 
     <Fact>
@@ -254,6 +263,8 @@ Public Class MainWindowTests
         Assert.Equal(main.def_motion(0).x0, main.def_motion(1).x0)
         Assert.NotEqual(main.def_motion(1).x0, main.def_motion(2).x0)
         Assert.Equal({738, 738, 738}, main.def_motion.Take(3).Select(Function(m) m.T0))
+        Retype(main, main.txtBeat, "999999999999999")
+        Assert.Equal(135, main.Beat_n)
     End Sub
 
     <Fact>
