@@ -30,8 +30,8 @@ Public Class frm_main
 	
 	Public Declare Function timeKillEvent Lib "WINMM" (ByVal uID As Integer) As Integer
 	Declare Function timeSetEvent Lib "WINMM" (ByVal uDelay As Integer, ByVal uResolution As Integer, ByVal lpFunction As Integer, ByVal dwUser As Integer, ByVal uFlags As Integer) As Integer
-	Declare Function timeBeginPeriod Lib "winmm.dll" Alias "timeBeginPeriod" (ByVal uPeriod As Long) As Long
-	Declare Function timeEndPeriod Lib "winmm.dll" Alias "timeEndPeriod" (ByVal uPeriod As Long) As Long
+	Declare Function timeBeginPeriod Lib "winmm.dll" Alias "timeBeginPeriod" (ByVal uPeriod As Integer) As Integer
+	Declare Function timeEndPeriod Lib "winmm.dll" Alias "timeEndPeriod" (ByVal uPeriod As Integer) As Integer
 	Declare Function timeGetTime Lib "winmm.dll" () As Integer
 	Declare Function QueryPerformanceCounter Lib "Kernel32" (ByRef X As Long) As Short
 	Declare Function QueryPerformanceFrequency Lib "Kernel32" (ByRef X As Long) As Short
@@ -574,7 +574,7 @@ Public Class frm_main
 		If Len(strxl) = 0 Then strxl = "1"
 		mm = Int(Val(cmb_speed.Text))
 
-        T0 = BeatInterval(txtBeat.Text, mm)
+        T0 = BeatInterval(strxl, mm)
 
         If InStr(strxl, " ") Then flg_normbeat = True
         If chkDiv.Checked = False Then
@@ -758,6 +758,8 @@ Public Class frm_main
             x_cr = def_motion(0).x0 + cx - wideBmark / 2
             g.DrawString(ch, mfont, bcol_brush, x_cr, y_cr)
         End If
+        g.Dispose()
+        If Picture2.Font IsNot mfont Then mfont.Dispose()
     End Sub
 	
 	''' <summary>
@@ -851,6 +853,7 @@ Public Class frm_main
         flg_sp_chg = True
         Exit Sub
 man2: 
+        FileClose(1)
         save_mode = True
 
     End Sub
@@ -1322,6 +1325,9 @@ man2:
 		g.Clear(bgcolor0)
 		x = def_motion(Beat_i).x0 + cx / 2
 		g.DrawImage(ballBitmap, x, rangeH + 5)
+		g.Dispose()
+		' Gives back the 1 ms resolution that TimerAtBeat asked for at the beat that ends here.
+		timeEndPeriod(1)
 		Beat_m = Beat_i
 		Beat_i = nextBeat(Beat_i)
 
@@ -1451,7 +1457,7 @@ man2:
 	Private Sub TimerAtBeat()
 		' この行が必要だった・・・
 		DS_n = 1 'div sound
-		' This asks winmm for 1 ms timer resolution, and it is called on every beat.
+		' This asks winmm for 1 ms timer resolution on every beat; putMark_beat gives it back.
 		timeBeginPeriod(1)
 		PrevBTime = GetTickCount
 		NextBTime = PrevBTime + def_motion(Beat_m).T0

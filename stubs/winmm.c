@@ -23,7 +23,12 @@ int32_t midiOutClose(int32_t handle)
     return 0;
 }
 
-int64_t timeBeginPeriod(int64_t period)
+int32_t timeBeginPeriod(int32_t period)
+{
+    return 0;
+}
+
+int32_t timeEndPeriod(int32_t period)
 {
     return 0;
 }
