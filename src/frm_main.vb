@@ -18,7 +18,7 @@ Public Class frm_main
 	Public Const DEV_T_COUNT As Long = 40
 	
 	Public Const BEFOREBEAT As Short = 40
-	Public Const VK_DIVIDE As Integer = 191
+	Public Const VK_OEM_2 As Integer = 191
 	
 	Public Const SRCCOPY As Integer = &HCC0020 ' (DWORD) dest = source
 	Public Const SRCPAINT As Integer = &HEE0086 ' (DWORD) dest = source OR dest
@@ -355,8 +355,8 @@ Public Class frm_main
             Case Keys.B
                 txtBeat.Focus()
             ' 191 is the virtual-key code of the '/' key on a US layout, matching the "/" accepted
-            ' in cmb_speed_KeyPress1.
-            Case Keys.P, VK_DIVIDE
+            ' in cmb_speed_KeyPress.
+            Case Keys.P, VK_OEM_2
                 btn_tap.Focus()
             Case Keys.Up, Keys.Left, Keys.Down, Keys.Right, Keys.T
                 cmb_speed.Focus()
@@ -384,7 +384,7 @@ Public Class frm_main
         End Select
     End Sub
 
-    Private Sub btn_tap_Enter1(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn_tap.Enter
+    Private Sub btn_tap_Enter(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btn_tap.Enter
         btn_tap.BackColor = Color.Gold
     End Sub
     Private Sub btn_tap_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles btn_tap.KeyDown
@@ -450,7 +450,7 @@ Public Class frm_main
     ''' codes. "/" and "p" jump to the tap button. Other characters are swallowed by setting the
     ''' char to 0 and Handled.
     ''' </summary>
-    Private Sub cmb_speed_KeyPress1(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cmb_speed.KeyPress
+    Private Sub cmb_speed_KeyPress(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyPressEventArgs) Handles cmb_speed.KeyPress
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         Select Case KeyAscii
             ' The new tempo goes into temp_motion and takes effect at the next beat.
@@ -539,11 +539,10 @@ Public Class frm_main
     End Sub
 	
 	''' <summary>
-	''' Builds one motionParm per beat from txtBeat and the tempo. Inside this Sub, m_parm is the
-	''' parameter, not the menu field of the same name. Each non-space digit is one beat lasting
-	''' digit × BeatInterval. Spaces add no beat and only widen the gap between marks.
+	''' Builds one motionParm per beat from txtBeat and the tempo. Each non-space digit is one beat
+	''' lasting digit × BeatInterval. Spaces add no beat and only widen the gap between marks.
 	''' </summary>
-	Sub make_def_motion(ByRef m_parm() As motionParm)
+	Sub make_def_motion(ByRef motion() As motionParm)
 		Dim i, j As Short
 		Dim T0 As Integer
 		Dim div As Short
@@ -555,8 +554,8 @@ Public Class frm_main
 		Dim flg_normbeat As Boolean
 		Dim k As Short
 		
-		For i = 0 To UBound(m_parm) - 1
-			m_parm(i) = Nothing
+		For i = 0 To UBound(motion) - 1
+			motion(i) = Nothing
 		Next i
 		
 		rangeW = Picture1.Width - 2 * mgnLR - cx
@@ -582,18 +581,18 @@ Public Class frm_main
 			If Len(strxl) = 1 Then
 				' mode 1
 				div = Val(strxl)
-				m_parm(0).div = div
-				m_parm(0).T0 = T0 * div
-				m_parm(0).H = rangeH
-				m_parm(0).Lx = 0
-				m_parm(0).x0 = 30 + (-cx / 2 + rangeW / 2)
-				m_parm(0).Vx = 0
+				motion(0).div = div
+				motion(0).T0 = T0 * div
+				motion(0).H = rangeH
+				motion(0).Lx = 0
+				motion(0).x0 = 30 + (-cx / 2 + rangeW / 2)
+				motion(0).Vx = 0
 				' Ypara = 4H/T0 is the slope of that parabola at takeoff, in px per ms.
-				m_parm(0).Ypara = 4 * m_parm(0).H / m_parm(0).T0
+				motion(0).Ypara = 4 * motion(0).H / motion(0).T0
 				Tmax = T0
 				Hmax = rangeH
 				Beat_n = 1
-				m_parm(1).x0 = m_parm(0).x0
+				motion(1).x0 = motion(0).x0
 			Else
 				' mode 2
 				widthL = rangeW / (Len(strxl) - 1)
@@ -606,18 +605,18 @@ Public Class frm_main
 					strB = Mid(strxl, j + 1, 1)
 					If strB <> " " Then
 						div = Val(strB)
-						m_parm(i).div = div
-						m_parm(i).T0 = T0 * div
-						If m_parm(i).T0 > distanceL Then
-							distanceL = m_parm(i).T0
+						motion(i).div = div
+						motion(i).T0 = T0 * div
+						If motion(i).T0 > distanceL Then
+							distanceL = motion(i).T0
 						End If
-						If m_parm(i).T0 < minTimerRange Then
-							minTimerRange = m_parm(i).T0
+						If motion(i).T0 < minTimerRange Then
+							minTimerRange = motion(i).T0
 						End If
 						' The ball is drawn at x0 + cx/2, so mark j puts its left edge at 30 +
 						' widthL*j. Because rangeW = width - 60 - cx, the last mark's right edge
 						' sits 30 px inside the right border.
-						m_parm(i).x0 = 30 - cx / 2 + widthL * j
+						motion(i).x0 = 30 - cx / 2 + widthL * j
 						i = i + 1
 					End If
 				Next 
@@ -629,22 +628,22 @@ Public Class frm_main
 					' Arc height grows with the square of the beat length, as under constant
 					' gravity. With "21" the second beat is half as long and rises to a quarter of
 					' rangeH.
-					m_parm(j).H = ((m_parm(j).T0 / distanceL) ^ 2) * rangeH
+					motion(j).H = ((motion(j).T0 / distanceL) ^ 2) * rangeH
 					If j = Beat_n - 1 Then
 						' The last beat flies back to the first mark, so its Lx is negative and Vx
 						' points left.
-						m_parm(j).Lx = m_parm(0).x0 - m_parm(j).x0
+						motion(j).Lx = motion(0).x0 - motion(j).x0
 					Else
-						m_parm(j).Lx = m_parm(j + 1).x0 - m_parm(j).x0
+						motion(j).Lx = motion(j + 1).x0 - motion(j).x0
 						If flg_normbeat Then
 							' This scaling applies only when the pattern has a space and all beats
 							' are equally long. A wider jump then gets a taller arc: an Lx of a
 							' quarter of rangeW halves H.
-							m_parm(j).H = ((m_parm(j).Lx / rangeW) ^ 0.5) * m_parm(j).H
+							motion(j).H = ((motion(j).Lx / rangeW) ^ 0.5) * motion(j).H
 						End If
 					End If
-					m_parm(j).Vx = CDbl(m_parm(j).Lx) / m_parm(j).T0
-					m_parm(j).Ypara = 4 * m_parm(j).H / m_parm(j).T0
+					motion(j).Vx = CDbl(motion(j).Lx) / motion(j).T0
+					motion(j).Ypara = 4 * motion(j).H / motion(j).T0
 				Next 
 			End If
 		Else
@@ -652,17 +651,17 @@ Public Class frm_main
             If Len(strxl) = 1 Then
                 div = Val(strxl)
                 For i = 0 To div - 1
-                    m_parm(i).div = 1
-                    m_parm(i).T0 = T0
+                    motion(i).div = 1
+                    motion(i).T0 = T0
                     '' 0.6 --> same as default size at beat-there is one or less
-                    m_parm(i).H = 0.6 * rangeH
-                    m_parm(i).x0 = intMrgnL - cx / 2 + rangeW / 2
-                    m_parm(i).Lx = 0
-                    m_parm(i).Vx = 0
-                    m_parm(i).Ypara = 4 * m_parm(i).H / m_parm(i).T0
+                    motion(i).H = 0.6 * rangeH
+                    motion(i).x0 = intMrgnL - cx / 2 + rangeW / 2
+                    motion(i).Lx = 0
+                    motion(i).Vx = 0
+                    motion(i).Ypara = 4 * motion(i).H / motion(i).T0
                 Next
-                m_parm(div - 1).H = rangeH
-                m_parm(div - 1).Ypara = 4 * m_parm(div - 1).H / m_parm(div - 1).T0
+                motion(div - 1).H = rangeH
+                motion(div - 1).Ypara = 4 * motion(div - 1).H / motion(div - 1).T0
                 Beat_n = div
             Else
                 '' div>=2
@@ -674,9 +673,9 @@ Public Class frm_main
                     If strB <> " " Then
                         div = Val(strB)
                         For k = 0 To div - 1
-                            m_parm(i).div = 1
-                            m_parm(i).T0 = T0
-                            m_parm(i).x0 = 30 - cx / 2 + widthL * j
+                            motion(i).div = 1
+                            motion(i).T0 = T0
+                            motion(i).x0 = 30 - cx / 2 + widthL * j
                             i = i + 1
                         Next
                     End If
@@ -684,17 +683,17 @@ Public Class frm_main
                 Beat_n = i
                 For i = 0 To Beat_n - 1
                     If i = Beat_n - 1 Then
-                        m_parm(i).Lx = m_parm(0).x0 - m_parm(i).x0
+                        motion(i).Lx = motion(0).x0 - motion(i).x0
                     Else
-                        m_parm(i).Lx = m_parm(i + 1).x0 - m_parm(i).x0
+                        motion(i).Lx = motion(i + 1).x0 - motion(i).x0
                     End If
-                    If m_parm(i).Lx = 0 Then
-                        m_parm(i).H = 0.6 * rangeH
+                    If motion(i).Lx = 0 Then
+                        motion(i).H = 0.6 * rangeH
                     Else
-                        m_parm(i).H = rangeH
+                        motion(i).H = rangeH
                     End If
-                    m_parm(i).Vx = CDbl(m_parm(i).Lx) / m_parm(i).T0
-                    m_parm(i).Ypara = 4 * m_parm(i).H / m_parm(i).T0
+                    motion(i).Vx = CDbl(motion(i).Lx) / motion(i).T0
+                    motion(i).Ypara = 4 * motion(i).H / motion(i).T0
                 Next
             End If
         End If
@@ -1029,7 +1028,7 @@ man2:
 					Case Keys.F5, Keys.Space
 						MetroStart()
 						isProcessed = True
-					Case Keys.F6, VK_DIVIDE, Keys.P, Keys.A
+					Case Keys.F6, VK_OEM_2, Keys.P, Keys.A
 						tapping()
 						isProcessed = True
 					Case Keys.F7
@@ -1148,16 +1147,16 @@ man2:
 	Private Sub TempoDown()
 		'F3を押すたびに，テンポを１段ずつ下げる．
 		Dim i As Integer
-		Dim i_s5 As Integer
+		Dim i_spd As Integer
 		
-		i_s5 = Val(cmb_speed.Text)
+		i_spd = Val(cmb_speed.Text)
 		' At or below the lowest entry there is nothing lower. Exiting here also keeps the loop
 		' below from selecting index -1.
-		If i_s5 <= 20 Then Exit Sub
+		If i_spd <= 20 Then Exit Sub
 		For i = 0 To cmb_speed.Items.Count - 1
             ' Example: 80 matches its own entry, so 76 is selected, while 85 stops at 88 and
             ' selects 84.
-            If i_s5 <= Val(GetItemString(cmb_speed, i)) Then
+            If i_spd <= Val(GetItemString(cmb_speed, i)) Then
                 cmb_speed.SelectedIndex = i - 1
                 Exit Sub
             End If
@@ -1167,14 +1166,14 @@ man2:
 	Private Sub TempoUp()
 		'F4を押すたびに，テンポを１段ずつ上げる．
 		Dim i As Short
-		Dim i_s5 As Integer
+		Dim i_spd As Integer
 		
-		i_s5 = Val(cmb_speed.Text)
-		If i_s5 < 300 Then
+		i_spd = Val(cmb_speed.Text)
+		If i_spd < 300 Then
 			' Finds the largest entry not above the tempo and selects the one after it: 80 gives
 			' 84 and 85 gives 88. A tempo at or above the last entry selects the last.
 			For i = cmb_speed.Items.Count To 1 Step -1
-	            If i_s5 >= Val(GetItemString(cmb_speed, i - 1)) Then
+	            If i_spd >= Val(GetItemString(cmb_speed, i - 1)) Then
 	                If i >= cmb_speed.Items.Count Then
 	                    cmb_speed.SelectedIndex = cmb_speed.Items.Count - 1
 	                Else
