@@ -80,8 +80,6 @@ Friend Class frm_tune
 
     Private Sub frm_tune_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 
-        Dim ret As Integer
-
         'チューニング　OFF
         status = False
 
@@ -89,8 +87,7 @@ Friend Class frm_tune
         If hMid <> 0 Then midiOutClose(hMid)
         ' Device -1 is the MIDI mapper. A non-zero return means failure; loading still continues,
         ' without sound.
-        ret = midiOutOpen(hMid, -1, 0, 0, 0)
-        If ret Then MsgBox("MIDIデバイスオープンに失敗しました。サウンド機能は無効となります。")
+        If midiOutOpen(hMid, -1, 0, 0, 0) Then MsgBox("MIDIデバイスオープンに失敗しました。サウンド機能は無効となります。")
     End Sub
 
     Private Sub Hz_switch_CheckedChanged(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles Hz_switch.CheckedChanged
@@ -98,54 +95,44 @@ Friend Class frm_tune
         If eventSender.Checked Then
             Dim Index As Short = Hz_switch.GetIndex(eventSender)
 
-            Dim ctr1 As Integer = 100
-            Dim ctr2 As Integer = 101
-            Dim ctr3 As Integer = 6
-            Dim ctr4 As Integer = 38
-
-
-            Dim val1 As Integer = 1
-            Dim val2 As Integer = 0
-
             Dim msb As Integer = 0
             Dim lsb As Integer = 0
 
 
             ' Controllers 101 and 100 select RPN 0,1 (fine tuning) for the data entry below.
-            midiOutShortMsg(hMid, 176 + ctr1 * 256 + val1 * 256 * 256)
-            midiOutShortMsg(hMid, 176 + ctr2 * 256 + val2 * 256 * 256)
+            midiOutShortMsg(hMid, 176 + 100 * 256 + 1 * 256 * 256)
+            midiOutShortMsg(hMid, 176 + 101 * 256 + 0 * 256 * 256)
 
             ' Index 0 is "+3" through index 6, "-3". Index 3 sends 64 and 0, the untuned centre.
             Select Case Index
 
                 Case 0
-                    msb = 115
-                    lsb = 76
+                    lsb = 115
+                    msb = 76
                 Case 1
-                    msb = 0
-                    lsb = 73
+                    lsb = 0
+                    msb = 73
                 Case 2
-                    msb = 3
-                    lsb = 69
+                    lsb = 3
+                    msb = 69
                 Case 3
-                    msb = 0
-                    lsb = 64
+                    lsb = 0
+                    msb = 64
                 Case 4
-                    msb = 53
-                    lsb = 60
+                    lsb = 53
+                    msb = 60
                 Case 5
-                    msb = 0
-                    lsb = 58
+                    lsb = 0
+                    msb = 58
                 Case 6
-                    msb = 100
-                    lsb = 56
+                    lsb = 100
+                    msb = 56
 
             End Select
 
-            ' The value named lsb goes to controller 6, the data-entry MSB, and msb goes to 38,
-            ' the LSB.
-            midiOutShortMsg(hMid, 176 + ctr3 * 256 + lsb * 256 * 256)
-            midiOutShortMsg(hMid, 176 + ctr4 * 256 + msb * 256 * 256)
+            ' Controller 6 takes the data-entry MSB and 38 the LSB.
+            midiOutShortMsg(hMid, 176 + 6 * 256 + msb * 256 * 256)
+            midiOutShortMsg(hMid, 176 + 38 * 256 + lsb * 256 * 256)
 
         End If
 
