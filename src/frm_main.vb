@@ -137,18 +137,12 @@ Public Class frm_main
 	
 	
 	''' <summary>
-	''' Stops the beat timer and closes the MIDI handle if one was opened. Cancel is passed back
-	''' unchanged.
+	''' Stops the beat timer and closes the MIDI handle if one was opened.
 	''' </summary>
 	Public Sub frm_main_FormClosing(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-		Dim Cancel As Boolean = eventArgs.Cancel
-		Dim UnloadMode As System.Windows.Forms.CloseReason = eventArgs.CloseReason
-		
 		btn_start.Focus()
 		beat_timer.Enabled = False
 		If hMid Then midiOutClose(hMid)
-		
-		eventArgs.Cancel = Cancel
 	End Sub
 	
 	''' <summary>
@@ -347,7 +341,6 @@ Public Class frm_main
     ''' </summary>
     Private Sub btn_start_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles btn_start.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.KeyData \ &H10000
         Select Case KeyCode
             Case Keys.T
                 cmb_speed.Focus()
@@ -389,7 +382,6 @@ Public Class frm_main
     End Sub
     Private Sub btn_tap_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles btn_tap.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.KeyData \ &H10000
         Select Case KeyCode
             Case Keys.T
                 cmb_speed.Focus()
@@ -412,9 +404,7 @@ Public Class frm_main
     ''' </summary>
     Public Sub cmb_speed_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim KeyCode As Short = eventArgs.KeyCode
-        Dim Shift As Short = eventArgs.KeyData \ &H10000
         Dim i_spd, i As Short
-        Dim inJ As Integer
         
 		If cmb_speed.SelectedIndex = -1 Then
 			i_spd = Val(cmb_speed.Text)
@@ -434,8 +424,7 @@ Public Class frm_main
 					Next 
 				Case System.Windows.Forms.Keys.Down
 					eventArgs.Handled = True
-					inJ = cmb_speed.Items.Count - 1
-					For i = 0 To inJ
+					For i = 0 To cmb_speed.Items.Count - 1
 						If i_spd <= Val(GetItemString(cmb_speed, i)) Then
 							cmb_speed.SelectedIndex = i - 1
 							Exit For
@@ -478,7 +467,6 @@ Public Class frm_main
     Private Sub frm_main_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         ' init must run before cx and rangeW are used, because it loads the ball bitmap they
         ' depend on.
-        Dim i_spd, i As Short
 
         'フォームのキー押下でイベントが発生するように設定
         KeyPreview = True
@@ -642,7 +630,7 @@ Public Class frm_main
 							motion(j).H = ((motion(j).Lx / rangeW) ^ 0.5) * motion(j).H
 						End If
 					End If
-					motion(j).Vx = CDbl(motion(j).Lx) / motion(j).T0
+					motion(j).Vx = motion(j).Lx / motion(j).T0
 					motion(j).Ypara = 4 * motion(j).H / motion(j).T0
 				Next 
 			End If
@@ -692,7 +680,7 @@ Public Class frm_main
                     Else
                         motion(i).H = rangeH
                     End If
-                    motion(i).Vx = CDbl(motion(i).Lx) / motion(i).T0
+                    motion(i).Vx = motion(i).Lx / motion(i).T0
                     motion(i).Ypara = 4 * motion(i).H / motion(i).T0
                 Next
             End If
@@ -992,7 +980,6 @@ man2:
 	''' </summary>
 	Private Sub frm_main_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
 		Dim KeyCode As Short = eventArgs.KeyCode
-		Dim Shift As Short = eventArgs.KeyData \ &H10000
 		Dim isProcessed As Boolean
 		
 		'2008.1.4 changed

@@ -20,7 +20,7 @@ Friend Class frm_save
 		Print(1, beat.Text & ") m")
 		
 		' A blank or non-numeric tempo is saved as 80.
-		If Val((tempo.Text)) = 0 Then
+		If Val(tempo.Text) = 0 Then
 			tempo.Text = 80
 		End If
 		
