@@ -721,7 +721,7 @@ Public Class frm_main
 				' sub-beats at one mark gets one label.
 				If def_motion(j).Lx <> 0 Then
 					' When unchecked, the "^" set above is drawn at every mark instead of numbers.
-					If chkBmark.CheckState = 1 Then
+					If chkBmark.CheckState = CheckState.Checked Then
 						ch = LTrim(Str(i))
                         wideBmark = g.MeasureString(ch, mfont, 1000, sf).Width
                     End If
@@ -738,7 +738,7 @@ Public Class frm_main
                 End If
             Next
         Else
-            If chkBmark.CheckState = 1 Then
+            If chkBmark.CheckState = CheckState.Checked Then
                 ch = "1"
                 wideBmark = g.MeasureString(ch, mfont, 1000, sf).Width
             End If
@@ -915,22 +915,22 @@ man2:
 			_sound_switch_1.Checked = False
 		End If
 		If m_parm(Index).a = "1" Then
-			BGdisp.CheckState = 1
+			BGdisp.CheckState = CheckState.Checked
 		End If
 		If m_parm(Index).a = "0" Then
-			BGdisp.CheckState = 0
+			BGdisp.CheckState = CheckState.Unchecked
 		End If
 		If m_parm(Index).d = "1" Then
-			chkBmark.CheckState = 1
+			chkBmark.CheckState = CheckState.Checked
 		End If
 		If m_parm(Index).d = "0" Then
-			chkBmark.CheckState = 0
+			chkBmark.CheckState = CheckState.Unchecked
 		End If
 		If m_parm(Index).f = "1" Then
-			chkDiv.CheckState = 1
+			chkDiv.CheckState = CheckState.Checked
 		End If
 		If m_parm(Index).f = "0" Then
-			chkDiv.CheckState = 0
+			chkDiv.CheckState = CheckState.Unchecked
 		End If
 		dispMemo(m_parm(Index).memo)
 		memoStr = m_parm(Index).memo
@@ -1235,7 +1235,7 @@ man2:
 		
 		' KeyPress runs before the character reaches Text, so this rebuild still sees the old
 		' pattern. txtBeat_TextChanged rebuilds with the new one. Beat digits are 1–9 only.
-		If (KeyAscii >= 49) And (KeyAscii <= 57) Or (KeyAscii = 32) Or KeyAscii = System.Windows.Forms.Keys.Enter Or (KeyAscii = System.Windows.Forms.Keys.Back) Then
+		If (KeyAscii >= Keys.D1) And (KeyAscii <= Keys.D9) Or (KeyAscii = Keys.Space) Or KeyAscii = System.Windows.Forms.Keys.Enter Or (KeyAscii = System.Windows.Forms.Keys.Back) Then
 			If Len(txtBeat.Text) > 0 Then
 				make_def_motion(def_motion)
 			End If
