@@ -146,7 +146,7 @@ Public Class frm_main
 	End Sub
 	
 	''' <summary>
-	''' Keeps the form at least 714 × 630. At that size Picture1 becomes 646 × 450.
+	''' Keeps the form at least 714 × 630. At that width Picture1 becomes 646 wide.
 	''' </summary>
 	Private Sub frm_main_Resize(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Resize
 		Dim pW, pH As Short
@@ -1377,8 +1377,8 @@ man2:
         End If
         Vol = 127
         ' The note-on is packed low byte first: status, note, velocity. &H99 is note-on on MIDI
-        ' channel 10, and Note 35 with Vol 127 gives &H7F2399. midiOff_timer is 100 ms throughout
-        ' the shown code, so each note lasts 100 ms.
+        ' channel 10, and Note 35 with Vol 127 gives &H7F2399. midiOff_timer runs 100 ms, so
+        ' each note lasts 100 ms.
         midiOutShortMsg(hMid, &H99 + Note * &H100 + Vol * &H10000)
         midiOff_timer.Start()
     End Sub
@@ -1451,7 +1451,7 @@ man2:
 		If Beat_m >= Beat_n Then Beat_m = Beat_n - 1
 		beat_timer.Interval = def_motion(Beat_m).T0
 		beat_timer.Start()
-		'30 ms before a beat
+		'BEFOREBEAT ms before a beat
 		If chkSound.Checked Then
 			' For digits 1–9, BeatInterval's 100 ms floor keeps this interval at 60 ms or more. A
 			' Timer Interval must be positive.
