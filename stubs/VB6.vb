@@ -29,15 +29,6 @@ Namespace Global.Microsoft.VisualBasic.Compatibility.VB6
             Return indexes(button)
         End Function
 
-        Default Public ReadOnly Property Item(ByVal index As Short) As RadioButton
-            Get
-                For Each pair In indexes
-                    If pair.Value = index Then Return pair.Key
-                Next
-                Throw New ArgumentOutOfRangeException("index")
-            End Get
-        End Property
-
         Private Sub Button_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs)
             RaiseEvent CheckedChanged(sender, e)
         End Sub
